@@ -20,9 +20,9 @@ Public Class GetHostName
 		lvsi = New ListViewItem.ListViewSubItem
 		lvsi.Text = HostName
 
-		lvi.SubItems.Add(lvsi)
+		lvi.ListView.Invoke(New MethodInvoker(Sub() lvi.SubItems.Add(lvsi)))
 
-		tc.Tc = tc.Tc + 1
+		Threading.Interlocked.Increment(tc.Tc)
 
 	End Sub
 End Class

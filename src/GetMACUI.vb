@@ -12,7 +12,7 @@ Public Class GetMACUI
         Dim lvsi As ListViewItem.ListViewSubItem
         lvsi = New ListViewItem.ListViewSubItem
         lvsi.Text = macaddr
-        lvi.SubItems.Add(lvsi)
-        tc.Tc = tc.Tc + 1
+        lvi.ListView.Invoke(New MethodInvoker(Sub() lvi.SubItems.Add(lvsi)))
+        Threading.Interlocked.Increment(tc.Tc)
     End Sub
 End Class

@@ -13,19 +13,24 @@ Public Class mainui
         Dim m As New GetSubnetList
         Dim col As Collection
         col = m.GetIPListInCollection(subnet)
+        If col Is Nothing Then
+            sbar.Invoke(New MethodInvoker(Sub() sbar.Panels(0).Text = "Not a valid IP address: " & subnet))
+            Exit Sub
+        End If
+        ' This thread changes the form's controls only through Invoke, on the form's own thread.
         ' Clear also removes the columns, so the three headers are added again on each run.
-        listv.Clear()
-        sbar.Panels(0).Text = "Scanning..."
+        listv.Invoke(New MethodInvoker(Sub() listv.Clear()))
+        sbar.Invoke(New MethodInvoker(Sub() sbar.Panels(0).Text = "Scanning..."))
 
         Dim sCh As String
         Dim astrCh() As String = {"IP Address", "MAC Address", "Computer Name"}
         For Each sCh In astrCh
             Dim ch As New ColumnHeader
             ch.Text = sCh
-            listv.Columns.Add(ch)
+            listv.Invoke(New MethodInvoker(Sub() listv.Columns.Add(ch)))
         Next
 
-        sbar.Panels(0).Text = "Scanning for MAC..."
+        sbar.Invoke(New MethodInvoker(Sub() sbar.Panels(0).Text = "Scanning for MAC..."))
         Dim ip As String
         For Each ip In col
             Dim c As New GetMACUI
@@ -33,7 +38,7 @@ Public Class mainui
             Dim t As System.Threading.Thread
             c.IP = ip
             lvi = New ListViewItem(ip)
-            listv.Items.Add(lvi)
+            listv.Invoke(New MethodInvoker(Sub() listv.Items.Add(lvi)))
             c.lvi = lvi
             ' All workers share this one counter instance.
             c.tc = tc
@@ -47,7 +52,7 @@ Public Class mainui
             System.Threading.Thread.Sleep(100)
         End While
 
-        sbar.Panels(0).Text = "Scanning for HostNames..."
+        sbar.Invoke(New MethodInvoker(Sub() sbar.Panels(0).Text = "Scanning for HostNames..."))
         Dim lv As ListViewItem
         For Each lv In listv.Items
             ' Only addresses whose MAC column holds text get a host-name lookup.
@@ -68,14 +73,14 @@ Public Class mainui
         While tc.Tc < mcol.Count
             System.Threading.Thread.Sleep(100)
         End While
-        sbar.Panels(0).Text = "Terminated"
+        sbar.Invoke(New MethodInvoker(Sub() sbar.Panels(0).Text = "Terminated"))
 
         'auto size columns
         Dim i As Integer
         Dim api As New BL.API
         Dim msg As New ListViewMsg
         For i = 0 To listv.Columns.Count - 1
-            api.SendMessage(listv.Handle, msg.LVM_SETCOLUMNWIDTH, i, msg.LVSCW_AUTOSIZE_USEHEADER)
+            listv.Invoke(New MethodInvoker(Sub() api.SendMessage(listv.Handle, msg.LVM_SETCOLUMNWIDTH, i, msg.LVSCW_AUTOSIZE_USEHEADER)))
         Next
 
     End Sub
