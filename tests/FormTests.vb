@@ -65,7 +65,8 @@ Public Class FormTests
             Dim empty = listv.Items(19)
             Assert.That(empty.SubItems.Count, [Is].EqualTo(2))
             Assert.That(empty.SubItems(1).Text, [Is].EqualTo(""))
-            Assert.That(listv.Columns(1).Width, [Is].GreaterThanOrEqualTo(TextRenderer.MeasureText(mac, listv.Font).Width))
+            ' Sized to their contents, the MAC column is wider than the IP column; unsized, both are as wide.
+            Assert.That(listv.Columns(1).Width, [Is].GreaterThan(listv.Columns(0).Width))
         End Using
     End Sub
 
