@@ -77,10 +77,8 @@ Public Class mainui
 
         'auto size columns
         Dim i As Integer
-        Dim api As New BL.API
-        Dim msg As New ListViewMsg
         For i = 0 To listv.Columns.Count - 1
-            listv.Invoke(New MethodInvoker(Sub() api.SendMessage(listv.Handle, msg.LVM_SETCOLUMNWIDTH, i, msg.LVSCW_AUTOSIZE_USEHEADER)))
+            listv.Invoke(New MethodInvoker(Sub() API.SendMessage(listv.Handle, ListViewMsg.LVM_SETCOLUMNWIDTH, i, ListViewMsg.LVSCW_AUTOSIZE_USEHEADER)))
         Next
 
     End Sub
