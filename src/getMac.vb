@@ -28,7 +28,7 @@ Public Class GetMac
 		SrcIP = 0
 		Try
 			MacResult = SendARP(DestIP, SrcIP, MacAddr, MacAddrLen)
-			If MacResult = 0 Then
+			If MacResult = BL.API.NO_ERROR Then
 				If (MacAddrLen <> 0) And Not (IsNothing(MacAddr)) Then
 					Dim IT As New IntegerTypes
 					IT.Long0 = MacAddr
